@@ -88,9 +88,9 @@ Public Module GlobalVariables
     ''' Nothing on either side. Strings compare case-sensitively, so "abc" to "ABC" counts as a
     ''' change, while Nothing to Nothing does not.
     ''' </summary>
-    Friend Function SetIfChanged(Of T)(value As T, ByRef newValue As T) As Boolean
-        If Not Object.Equals(value, newValue) Then
-            newValue = value
+    Friend Function SetIfChanged(Of T)(value As T, ByRef field As T) As Boolean
+        If Not Object.Equals(value, field) Then
+            field = value
             Return True
         End If
         Return False
